@@ -53,6 +53,16 @@ Public Class ZeroFormTests
         Assert.Equal(CType(Art.GetObject(name), Bitmap).GetPixel(0, 0), CType(image, Bitmap).GetPixel(0, 0))
     End Sub
 
+    ' The mouse over the box shows its hover image and the banner; away again, its normal image and the updater banner.
+    Private Shared Sub AssertHover(form As ZeroForm, box As PictureBox, hover As String, normal As String, banner As String)
+        Raise(box, "OnMouseEnter")
+        AssertArt(hover, box.Image)
+        AssertArt(banner, form.State.BackgroundImage)
+        Raise(box, "OnMouseLeave")
+        AssertArt(normal, box.Image)
+        AssertArt("State_Updater", form.State.BackgroundImage)
+    End Sub
+
     Private Shared Function Opened(expected As String) As Boolean
         Dim log As String = Path.Combine(Home, "xdg-open.log")
         For wait As Integer = 1 To 50
@@ -73,24 +83,9 @@ Public Class ZeroFormTests
             AssertArt("Close_Alap", form.CloseForm.BackgroundImage)
             AssertArt("State_Updater", form.State.BackgroundImage)
 
-            Raise(form.Download, "OnMouseEnter")
-            AssertArt("Arrow_Hover", form.Download.Image)
-            AssertArt("State_Download", form.State.BackgroundImage)
-            Raise(form.Download, "OnMouseLeave")
-            AssertArt("Arrow_Alap", form.Download.Image)
-            AssertArt("State_Updater", form.State.BackgroundImage)
-
-            Raise(form.WebOpen, "OnMouseEnter")
-            AssertArt("Web_Hover", form.WebOpen.Image)
-            AssertArt("State_Webpage", form.State.BackgroundImage)
-            Raise(form.WebOpen, "OnMouseLeave")
-            AssertArt("Web_Alap", form.WebOpen.Image)
-            AssertArt("State_Updater", form.State.BackgroundImage)
-
-            Raise(form.CloseForm, "OnMouseEnter")
-            AssertArt("Close_Hover", form.CloseForm.Image)
-            Raise(form.CloseForm, "OnMouseLeave")
-            AssertArt("Close_Alap", form.CloseForm.Image)
+            AssertHover(form, form.Download, "Arrow_Hover", "Arrow_Alap", "State_Download")
+            AssertHover(form, form.WebOpen, "Web_Hover", "Web_Alap", "State_Webpage")
+            AssertHover(form, form.CloseForm, "Close_Hover", "Close_Alap", "State_Updater")
 
             Raise(form.CloseForm, "OnClick")
             Assert.True(form.IsDisposed)
