@@ -1,12 +1,11 @@
 ' Stand-in for the update server: serves the files of the folder that it is given under
 ' http://updates.example/dayz/files/Launcher/ to clients that take it as their http_proxy.
 ' Usage: UpdateServer.exe FOLDER PORT
-Imports System.IO
 Imports System.Net
 
 Public Module UpdateServer
 
-    Public Const FilesPath As String = "/dayz/files/Launcher/"
+    Private Const FilesPath As String = "/dayz/files/Launcher/"
 
     Sub Main(args As String())
         Start(args(0), CInt(args(1)))
@@ -14,7 +13,7 @@ Public Module UpdateServer
         Threading.Thread.Sleep(Threading.Timeout.Infinite)
     End Sub
 
-    Public Function Start(folder As String, port As Integer) As HttpListener
+    Public Sub Start(folder As String, port As Integer)
         Dim listener As New HttpListener
         listener.Prefixes.Add("http://*:" & port & "/")
         listener.Start()
@@ -25,8 +24,7 @@ Public Module UpdateServer
                                              End Sub)
         serving.IsBackground = True
         serving.Start()
-        Return listener
-    End Function
+    End Sub
 
     Private Sub Answer(context As HttpListenerContext, folder As String)
         Dim path As String = context.Request.Url.AbsolutePath
