@@ -63,6 +63,17 @@ Public Class ZeroFormTests
         AssertArt("State_Updater", form.State.BackgroundImage)
     End Sub
 
+    ' Clicks Download with the versions served; the dialog is answered with the folder that it offers, the Desktop.
+    Private Shared Function DownloadToDesktop(launcherVersion As String, installerVersion As String) As String
+        Publish(launcherVersion, installerVersion)
+        Dim desktop As String = Directory.CreateDirectory(Path.Combine(Home, "Desktop")).FullName
+        Ask("no", "no")
+        Using form As ZeroForm = Show()
+            Raise(form.Download, "OnClick")
+        End Using
+        Return desktop
+    End Function
+
     Private Shared Function Opened(expected As String) As Boolean
         Dim log As String = Path.Combine(Home, "xdg-open.log")
         For wait As Integer = 1 To 50
@@ -114,28 +125,14 @@ Public Class ZeroFormTests
 
     <Fact>
     Public Sub DownloadPutsBothProductsIntoThePickedFolder()
-        Publish("1.4.3", "2.0.2")
-        Dim desktop As String = Directory.CreateDirectory(Path.Combine(Home, "Desktop")).FullName
-        Ask("no", "no")
-
-        Using form As ZeroForm = Show()
-            Raise(form.Download, "OnClick")
-        End Using
-
+        Dim desktop As String = DownloadToDesktop("1.4.3", "2.0.2")
         Assert.Equal("launcher", File.ReadAllText(Path.Combine(desktop, "CynoRia Launcher 1.4.3.exe")))
         Assert.Equal("installer", File.ReadAllText(Path.Combine(desktop, "CynoRia Installer 2.0.2.exe")))
     End Sub
 
     <Fact>
     Public Sub ProductUnderMaintenanceIsNotDownloaded()
-        Publish("off", "2.0.3")
-        Dim desktop As String = Directory.CreateDirectory(Path.Combine(Home, "Desktop")).FullName
-        Ask("no", "no")
-
-        Using form As ZeroForm = Show()
-            Raise(form.Download, "OnClick")
-        End Using
-
+        Dim desktop As String = DownloadToDesktop("off", "2.0.3")
         Assert.False(File.Exists(Path.Combine(desktop, "CynoRia Launcher off.exe")))
         Assert.True(File.Exists(Path.Combine(desktop, "CynoRia Installer 2.0.3.exe")))
     End Sub
