@@ -26,28 +26,34 @@ Public Class ZeroForm
                 My.Computer.FileSystem.DeleteFile(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Updater", Nothing))
             End If
 
-            Dim LauncherVersion As String = Version("Launcher")
-            Dim InstallerVersion As String = Version("Installer")
+            Try
+                Dim LauncherVersion As String = Version("Launcher")
+                Dim InstallerVersion As String = Version("Installer")
 
-            If LauncherVersion = "off" Then
-                MsgBox("A CynoRia Launcher jelenleg karbantartás alatt van, ezért nem elérhető!", MsgBoxStyle.Exclamation, "Karbantartás")
-            Else
-                My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaLauncher.exe", My.Application.Info.DirectoryPath + "\" + "CynoRia Launcher " + LauncherVersion + ".exe", "", "", True, 10000, True)
-            End If
+                If LauncherVersion = "off" Then
+                    MsgBox("A CynoRia Launcher jelenleg karbantartás alatt van, ezért nem elérhető!", MsgBoxStyle.Exclamation, "Karbantartás")
+                Else
+                    My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaLauncher.exe", My.Application.Info.DirectoryPath + "\" + "CynoRia Launcher " + LauncherVersion + ".exe", "", "", True, 10000, True)
+                End If
 
-            If InstallerVersion = "off" Then
-                MsgBox("A CynoRia Installer jelenleg karbantartás alatt van, ezért nem elérhető!", MsgBoxStyle.Exclamation, "Karbantartás")
-            Else
-                My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaInstaller.exe", My.Application.Info.DirectoryPath + "\" + "CynoRia Installer " + InstallerVersion + ".exe", "", "", True, 10000, True)
-            End If
+                If InstallerVersion = "off" Then
+                    MsgBox("A CynoRia Installer jelenleg karbantartás alatt van, ezért nem elérhető!", MsgBoxStyle.Exclamation, "Karbantartás")
+                Else
+                    My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaInstaller.exe", My.Application.Info.DirectoryPath + "\" + "CynoRia Installer " + InstallerVersion + ".exe", "", "", True, 10000, True)
+                End If
 
-            If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing) = "Launcher" Then
-                Process.Start(My.Application.Info.DirectoryPath + "\" + "CynoRia Launcher " + LauncherVersion + ".exe")
-            End If
+                If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing) = "Launcher" AndAlso LauncherVersion <> "off" Then
+                    Process.Start(My.Application.Info.DirectoryPath + "\" + "CynoRia Launcher " + LauncherVersion + ".exe")
+                End If
 
-            If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing) = "Installer" Then
-                Process.Start(My.Application.Info.DirectoryPath + "\" + "CynoRia Installer " + InstallerVersion + ".exe")
-            End If
+                If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing) = "Installer" AndAlso InstallerVersion <> "off" Then
+                    Process.Start(My.Application.Info.DirectoryPath + "\" + "CynoRia Installer " + InstallerVersion + ".exe")
+                End If
+            Catch ex As Exception When TypeOf ex Is WebException OrElse TypeOf ex Is OperationCanceledException
+                MsgBox("A frissítés nem sikerült! " + ex.Message, MsgBoxStyle.Exclamation, "Hiba")
+                Me.Close()
+                Exit Sub
+            End Try
 
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\CynoRia", "Updater", "no")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\CynoRia", "Product", "no")
@@ -78,18 +84,26 @@ Public Class ZeroForm
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\CynoRia", "Updater", "no")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\CynoRia", "Product", "no")
 
-            Dim LauncherVersion As String = Version("Launcher")
-            Dim InstallerVersion As String = Version("Installer")
+            Try
+                Dim LauncherVersion As String = Version("Launcher")
+                Dim InstallerVersion As String = Version("Installer")
 
-            If LauncherVersion <> "off" Then
-                My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaLauncher.exe", SaveFolder.SelectedPath + "\" + "CynoRia Launcher " + LauncherVersion + ".exe", "", "", True, 999, True)
-            End If
+                If LauncherVersion <> "off" Then
+                    My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaLauncher.exe", SaveFolder.SelectedPath + "\" + "CynoRia Launcher " + LauncherVersion + ".exe", "", "", True, 999, True)
+                End If
 
-            If InstallerVersion <> "off" Then
-                My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaInstaller.exe", SaveFolder.SelectedPath + "\" + "CynoRia Installer " + InstallerVersion + ".exe", "", "", True, 999, True)
-            End If
+                If InstallerVersion <> "off" Then
+                    My.Computer.Network.DownloadFile("http://updates.example/dayz/files/Launcher/CynoRiaInstaller.exe", SaveFolder.SelectedPath + "\" + "CynoRia Installer " + InstallerVersion + ".exe", "", "", True, 999, True)
+                End If
 
-            MsgBox("A letöltés sikeresen befejeződött!", MsgBoxStyle.Information, "Hiba")
+                If LauncherVersion = "off" AndAlso InstallerVersion = "off" Then
+                    MsgBox("A CynoRia Launcher és Installer jelenleg karbantartás alatt van, ezért nem elérhető!", MsgBoxStyle.Exclamation, "Karbantartás")
+                Else
+                    MsgBox("A letöltés sikeresen befejeződött!", MsgBoxStyle.Information, "Hiba")
+                End If
+            Catch ex As Exception When TypeOf ex Is WebException OrElse TypeOf ex Is OperationCanceledException
+                MsgBox("A letöltés nem sikerült! " + ex.Message, MsgBoxStyle.Exclamation, "Hiba")
+            End Try
 
         End If
 
@@ -105,10 +119,10 @@ Public Class ZeroForm
 
     Function Version(ByVal Product As String) As String
 
-        Dim FileWeb As New WebClient
-        Dim FilerOn As New IO.StreamReader(FileWeb.OpenRead("http://updates.example/dayz/files/Launcher/On" + Product + ".txt"))
-        Dim CompileVersion As String = FilerOn.ReadLine
-        FilerOn.Close()
+        Dim CompileVersion As String
+        Using FileWeb As New WebClient, FilerOn As New IO.StreamReader(FileWeb.OpenRead("http://updates.example/dayz/files/Launcher/On" + Product + ".txt"))
+            CompileVersion = FilerOn.ReadLine
+        End Using
 
         If CompileVersion = "off" Then
             Return "off"

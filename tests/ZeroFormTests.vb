@@ -11,10 +11,12 @@ Public Class ZeroFormTests
     Private Shared ReadOnly Art As New ResourceManager("Zero.Resources", GetType(ZeroForm).Assembly)
     Private Shared ReadOnly Home As String = Environment.GetEnvironmentVariable("HOME")
     Private Shared ReadOnly ProgramFolder As String = Path.GetDirectoryName(GetType(ZeroForm).Assembly.Location)
+    Private Shared Unhandled As Exception
 
     Private Shared Function Serve() As String
         Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
         UpdateServer.Start(folder, New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port)
+        AddHandler Application.ThreadException, Sub(sender, e) Unhandled = e.Exception
         Return folder
     End Function
 
@@ -105,8 +107,13 @@ Public Class ZeroFormTests
 
     <Fact>
     Public Sub StartUpUpdateReplacesTheOldFileStartsTheProductThatAskedAndCloses()
-        Publish("1.4.2", "2.0.1")
+        ' The Launcher that asked is under maintenance: there is nothing of it to start.
+        Publish("off", "2.0.1")
         Dim oldFile As String = Path.Combine(Home, "CynoRia Launcher 1.0.exe")
+        Ask(oldFile, "Launcher")
+        Assert.True(Show().IsDisposed)
+
+        File.WriteAllText(Path.Combine(Served, "OnLauncher.txt"), "1.4.2")
         File.WriteAllText(oldFile, "old")
         Ask(oldFile, "Launcher")
         Dim launcher As String = Path.Combine(ProgramFolder, "CynoRia Launcher 1.4.2.exe")
@@ -119,6 +126,7 @@ Public Class ZeroFormTests
         Assert.Equal("launcher", File.ReadAllText(launcher))
         Assert.Equal("installer", File.ReadAllText(installer))
         Assert.True(Opened(launcher))
+        Assert.DoesNotContain(Path.Combine(ProgramFolder, "CynoRia Launcher off.exe"), File.ReadAllLines(Path.Combine(Home, "xdg-open.log")))
         Assert.Equal("no", Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Updater", Nothing))
         Assert.Equal("no", Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing))
     End Sub
@@ -135,6 +143,23 @@ Public Class ZeroFormTests
         Dim desktop As String = DownloadToDesktop("off", "2.0.3")
         Assert.False(File.Exists(Path.Combine(desktop, "CynoRia Launcher off.exe")))
         Assert.True(File.Exists(Path.Combine(desktop, "CynoRia Installer 2.0.3.exe")))
+    End Sub
+
+    <Fact>
+    Public Sub AVersionThatCannotBeReadIsReportedAndTheStartUpRequestStays()
+        Publish("1.4.4", "2.0.4")
+        File.Delete(Path.Combine(Served, "OnInstaller.txt"))
+        Ask(Path.Combine(Home, "CynoRia Installer 1.0.exe"), "Installer")
+        Assert.True(Show().IsDisposed)
+        Assert.Null(Unhandled)
+        Assert.Equal("Installer", Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing))
+
+        Directory.CreateDirectory(Path.Combine(Home, "Desktop"))
+        Ask("no", "no")
+        Using form As ZeroForm = Show()
+            Raise(form.Download, "OnClick")
+            Assert.False(form.IsDisposed)
+        End Using
     End Sub
 
     <Fact>
