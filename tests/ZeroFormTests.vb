@@ -65,13 +65,13 @@ Public Class ZeroFormTests
         AssertArt("State_Updater", form.State.BackgroundImage)
     End Sub
 
-    ' Clicks Download with the versions served; the dialog is answered with the folder that it offers, the Desktop.
-    Private Shared Function DownloadToDesktop(launcherVersion As String, installerVersion As String) As String
-        Publish(launcherVersion, installerVersion)
+    ' Clicks Download; the dialog is answered with the folder that it offers, the Desktop, and the window stays open.
+    Private Shared Function DownloadToDesktop() As String
         Dim desktop As String = Directory.CreateDirectory(Path.Combine(Home, "Desktop")).FullName
         Ask("no", "no")
         Using form As ZeroForm = Show()
             Raise(form.Download, "OnClick")
+            Assert.False(form.IsDisposed)
         End Using
         Return desktop
     End Function
@@ -133,14 +133,16 @@ Public Class ZeroFormTests
 
     <Fact>
     Public Sub DownloadPutsBothProductsIntoThePickedFolder()
-        Dim desktop As String = DownloadToDesktop("1.4.3", "2.0.2")
+        Publish("1.4.3", "2.0.2")
+        Dim desktop As String = DownloadToDesktop()
         Assert.Equal("launcher", File.ReadAllText(Path.Combine(desktop, "CynoRia Launcher 1.4.3.exe")))
         Assert.Equal("installer", File.ReadAllText(Path.Combine(desktop, "CynoRia Installer 2.0.2.exe")))
     End Sub
 
     <Fact>
     Public Sub ProductUnderMaintenanceIsNotDownloaded()
-        Dim desktop As String = DownloadToDesktop("off", "2.0.3")
+        Publish("off", "2.0.3")
+        Dim desktop As String = DownloadToDesktop()
         Assert.False(File.Exists(Path.Combine(desktop, "CynoRia Launcher off.exe")))
         Assert.True(File.Exists(Path.Combine(desktop, "CynoRia Installer 2.0.3.exe")))
     End Sub
@@ -154,12 +156,7 @@ Public Class ZeroFormTests
         Assert.Null(Unhandled)
         Assert.Equal("Installer", Registry.GetValue("HKEY_CURRENT_USER\CynoRia", "Product", Nothing))
 
-        Directory.CreateDirectory(Path.Combine(Home, "Desktop"))
-        Ask("no", "no")
-        Using form As ZeroForm = Show()
-            Raise(form.Download, "OnClick")
-            Assert.False(form.IsDisposed)
-        End Using
+        DownloadToDesktop()
     End Sub
 
     <Fact>
