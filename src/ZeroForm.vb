@@ -119,16 +119,16 @@ Public Class ZeroForm
 
     Function Version(ByVal Product As String) As String
 
-        Dim CompileVersion As String
-        Using FileWeb As New WebClient, FilerOn As New IO.StreamReader(FileWeb.OpenRead("http://updates.example/dayz/files/Launcher/On" + Product + ".txt"))
-            CompileVersion = FilerOn.ReadLine
+        Dim ServerVersion As String
+        Using FileWeb As New WebClient, VersionReader As New IO.StreamReader(FileWeb.OpenRead("http://updates.example/dayz/files/Launcher/On" + Product + ".txt"))
+            ServerVersion = VersionReader.ReadLine
         End Using
 
-        If CompileVersion = "off" Then
+        If ServerVersion = "off" Then
             Return "off"
         End If
 
-        Return CompileVersion
+        Return ServerVersion
 
     End Function
 
