@@ -1,4 +1,4 @@
-Imports System.Text, System.Security.Cryptography, System.IO, System.Net
+Imports System.IO, System.Net
 
 Public Class ZeroForm
 
